@@ -1,8 +1,23 @@
 Imports System.IO
 Imports System.Runtime.ExceptionServices
 
-' 画面のテスト用の補助。テストは1つずつ順に実行する（画面は同時に1つ）。
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+' 画面のテスト用の補助。テストはすべて UI コレクションで1つずつ順に実行する（画面は同時に1つ）。
+<CollectionDefinition("UI")>
+Public Class UICollection
+    Implements ICollectionFixture(Of ProgramFolder)
+End Class
+
+''' <summary>
+''' テスト中のプログラムのフォルダはテストホストのフォルダ。テストがそこに置いたファイルを最後に消す。
+''' </summary>
+Public Class ProgramFolder
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Directory.Exists(DynDir) Then Directory.Delete(DynDir, True)
+        File.Delete(Path.Combine(Application.StartupPath, "DynamicHP.log"))
+    End Sub
+End Class
 
 Module UI
 
