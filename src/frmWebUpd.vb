@@ -41,10 +41,10 @@ Public Class frmWebUpd
             Dim sv As String
             ' The decrypted domain name is preferred, and the ftp server is used only when it
             ' decrypts to empty. A missing table or row throws into the catch below.
-            If cEnc.DecryptString(ds.Tables("domain").Rows(0).Item("name").ToString, "YOUR_DECRYPTION_KEY") <> "" Then
-                sv = cEnc.DecryptString(ds.Tables("domain").Rows(0).Item("name").ToString, "YOUR_DECRYPTION_KEY")
+            If cEnc.DecryptString(ds.Tables("domain").Rows(0).Item("name").ToString, "YOUR_ENCRYPTION_KEY") <> "" Then
+                sv = cEnc.DecryptString(ds.Tables("domain").Rows(0).Item("name").ToString, "YOUR_ENCRYPTION_KEY")
             Else
-                sv = cEnc.DecryptString(ds.Tables("ftp").Rows(0).Item("sv").ToString, "YOUR_DECRYPTION_KEY")
+                sv = cEnc.DecryptString(ds.Tables("ftp").Rows(0).Item("sv").ToString, "YOUR_ENCRYPTION_KEY")
             End If
             '各ツールの開始コールサイン用
             Dim rKey As String = ""

@@ -53,4 +53,25 @@ Module UI
         Assert.True(seen, "画面が表示されませんでした。")
     End Sub
 
+    ''' <summary>
+    ''' frm をモーダルで表示する。seconds 秒たっても閉じなければ（出ているメッセージボックスも）閉じて、
+    ''' そのことを TimedOut で返す。
+    ''' </summary>
+    Public Function ShowFor(ByVal frm As Form, ByVal seconds As Integer) As (Result As DialogResult, TimedOut As Boolean)
+        Dim timedOut As Boolean = False
+        Using tm As New Timer With {.Interval = seconds * 1000}
+            AddHandler tm.Tick,
+                Sub()
+                    timedOut = True
+                    For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
+                        f.Close()
+                    Next
+                    frm.Close()
+                End Sub
+            tm.Start()
+            Dim result As DialogResult = frm.ShowDialog()
+            Return (result, timedOut)
+        End Using
+    End Function
+
 End Module
