@@ -40,7 +40,7 @@ Public Class WebTests
         If File.Exists(Path.Combine(DynDir, "srv.xml")) Then File.Delete(Path.Combine(DynDir, "srv.xml"))
         Dim result As DialogResult
         Using frm As New frmWebUpd(False)
-            WhenShown(Sub() result = frm.ShowDialog(), Function(f) f.GetType().Name = "MessageBoxForm",
+            WhenShown(Sub() result = ShowFor(frm, 10).Result, Function(f) f.GetType().Name = "MessageBoxForm",
                       Sub(f) Assert.Equal("更新エラー", f.Text))
         End Using
         Assert.Equal(DialogResult.Abort, result)
