@@ -48,8 +48,8 @@ Public Class frmWebUpd
             End If
             '各ツールの開始コールサイン用
             Dim rKey As String = ""
-            ' "hh" is the 12-hour hour, so 14:05:09 contributes "020509".
-            rKey = Now.ToString("yyyyMMddhhmmss")
+            ' "HH" is the 24-hour hour, so 14:05:09 contributes "140509".
+            rKey = Now.ToString("yyyyMMddHHmmss")
             'レガシースマート（旧スマートモデル）だった場合
             If ds.Tables("ssl").Rows(0).Item("type").ToString = "2" Then
                 If isResetUpload Then

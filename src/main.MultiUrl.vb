@@ -162,7 +162,7 @@ Public Class frmURL
             End If
 
         Catch ex As Exception
-
+            MsgBox("エラーが発生しました。" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "URL表示エラー")
         Finally
             ds.Clear()
             ds.Dispose()
@@ -221,6 +221,7 @@ Public Class frmURL
             End If
 
         Catch ex As Exception
+            MsgBox("エラーが発生しました。" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "URL表示エラー")
         End Try
 
     End Sub
