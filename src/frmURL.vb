@@ -314,8 +314,8 @@ Public Class frmURL
             Case PageType.ThemePC
                 ' Only search sets whose Syubetu equals the enum value are listed, so sb taken
                 ' from the row matches the selected type. PC theme links use c=3 and s=.
-                Dim searchSetRow() As DataRow = Me._dtSearchSet.Select("Syubetu = " & CStr(CInt(syubetu)))
-                For Each row As DataRow In searchSetRow
+                Dim searchSetRows() As DataRow = Me._dtSearchSet.Select("Syubetu = " & CStr(CInt(syubetu)))
+                For Each row As DataRow In searchSetRows
 
                     result.Rows.Add(
                         CBool(row("ShowHP")),
@@ -341,8 +341,8 @@ Public Class frmURL
 
             Case PageType.ThemeSMF
                 ' Smartphone theme links carry the set ID as tm= and no c parameter.
-                Dim searchSetRow() As DataRow = Me._dtSearchSet.Select("Syubetu = " & CStr(CInt(syubetu)))
-                For Each row As DataRow In searchSetRow
+                Dim searchSetRows() As DataRow = Me._dtSearchSet.Select("Syubetu = " & CStr(CInt(syubetu)))
+                For Each row As DataRow In searchSetRows
                     result.Rows.Add(
                         CBool(row("ShowHP")),
                         row("SetName").ToString,
@@ -394,12 +394,12 @@ Public Class frmURL
 
             ' Runs after the button column is added, so that column is also unsortable and
             ' centred.
-            For Each idx As DataGridViewColumn In .Columns
+            For Each col As DataGridViewColumn In .Columns
 
                 'ソート機能を使用できないようにする
-                idx.SortMode = DataGridViewColumnSortMode.NotSortable
+                col.SortMode = DataGridViewColumnSortMode.NotSortable
                 'ヘッダーの文字を中央に
-                idx.HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                col.HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
 
             Next
 
@@ -408,12 +408,12 @@ Public Class frmURL
 #End Region
 
     Private Sub grdURL_CellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles grdURL.CellBeginEdit
-        Dim KBN_DBG As DataGridView = CType(sender, DataGridView)
+        Dim dgv As DataGridView = CType(sender, DataGridView)
 
         ' The 表示 checkbox only mirrors the database flag and changes are never saved, so editing
         ' it and the button cell is cancelled.
-        If KBN_DBG.Columns(e.ColumnIndex).Name = "ShowHP" _
-        OrElse KBN_DBG.Columns(e.ColumnIndex).Name = "Button" Then
+        If dgv.Columns(e.ColumnIndex).Name = "ShowHP" _
+        OrElse dgv.Columns(e.ColumnIndex).Name = "Button" Then
             'CheckBox列とボタン列は、編集できないようにする
             e.Cancel = True
         End If
@@ -421,14 +421,14 @@ Public Class frmURL
     End Sub
 
     Private Sub grdURL_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdURL.CellClick
-        Dim KBN_DBG As DataGridView = CType(sender, DataGridView)
+        Dim dgv As DataGridView = CType(sender, DataGridView)
 
         ' Clicks on headers give index -1 and are ignored.
         If e.ColumnIndex >= 0 And e.RowIndex >= 0 Then
-            If KBN_DBG.Columns(e.ColumnIndex).Name = "Button" Then
+            If dgv.Columns(e.ColumnIndex).Name = "Button" Then
 
                 ' Copies the URL cell of the clicked row, not the button caption.
-                Clipboard.SetText(KBN_DBG.Rows(e.RowIndex).Cells("URL").Value.ToString())
+                Clipboard.SetText(dgv.Rows(e.RowIndex).Cells("URL").Value.ToString())
 
             End If
 
