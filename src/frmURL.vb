@@ -1,5 +1,5 @@
 Imports System.Drawing.Color
-Imports System.xml
+Imports System.Xml
 Imports System.Data.OleDb
 Imports System.Text
 Public Class frmURL
